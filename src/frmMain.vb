@@ -343,7 +343,7 @@ Public Class frmMain
         End If
 
         gbSelectFolder.Enabled = False
-        Dim di As sDirInfo = CType(cFileSystem.GetFilesRecursive(Me.tbFolder.Text, {".mkv"}, lbStatus), sDirInfo)
+        Dim di As sDirInfo = CType(cFileSystem.GetFilesRecursive(Me.tbFolder.Text, {".mkv"}, lbStatus, cbSubFolders.Checked), sDirInfo)
         di.Dateinamen.Sort()
 
         'Einstellungen
