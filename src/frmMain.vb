@@ -113,8 +113,8 @@ Public Class frmMain
                     Case rbNewFolder.Checked
                         If cbPreserveFolder.Checked Then
                             strFilename_Dest = System.IO.Path.Combine( _
-                            StrFolder, strFilename_Dest.Substring(Me.tbFolder.Text.Length).TrimStart("\"c))
-                            strFilename_Dest = strFilename_Dest.Replace("\Remux\", "\")
+                            StrFolder, strFilename_Dest.Substring(Me.tbFolder.Text.Length).TrimStart(IO.Path.DirectorySeparatorChar))
+                            strFilename_Dest = strFilename_Dest.Replace(IO.Path.DirectorySeparatorChar & "Remux" & IO.Path.DirectorySeparatorChar, IO.Path.DirectorySeparatorChar)
                             If Not IO.Directory.Exists(IO.Path.GetDirectoryName(strFilename_Dest)) Then
                                 IO.Directory.CreateDirectory(IO.Path.GetDirectoryName(strFilename_Dest))
                             End If
