@@ -1,0 +1,59 @@
+Public Class RemuxTests
+    Private Shared Function Tracks(ByVal strFile As String) As String()
+        Dim Media As New cMedia
+        Media.MKV_Pfad = Stubs
+        Dim mi As cMediaInfo = Media.GetMediaInfo(strFile)
+        Return (From a In mi.Audio Select "a" & a.Language).Concat(From s In mi.Subtitles Select "s" & s.Language).ToArray
+    End Function
+
+    Private Shared Function SearchAndCheck(ByVal strFile As String, Optional ByVal Rename As Boolean = True) As frmMain
+        Dim f As frmMain = OpenMain(Stubs, Rename)
+        f.tbFolder.Text = IO.Path.GetDirectoryName(strFile)
+        f.btSearch.PerformClick()
+        f.lvMKV.Items(0).Checked = True
+        Return f
+    End Function
+
+    <Fact>
+    Public Sub RenameKeepsTheGermanAudioAndNoSubtitles()
+        Dim strFile As String = MakeMkv(IO.Path.Combine(NewFolder(), "a.mkv"), ThreeAudioTwoSubs)
+        Dim Original() As Byte = IO.File.ReadAllBytes(strFile)
+        Dim f As frmMain = SearchAndCheck(strFile)
+        f.tbAudio.Text = "ger"
+        f.tbSubtiles.Text = ""
+        f.btConvert.PerformClick()
+        Assert.Equal({"ager"}, Tracks(strFile))
+        Assert.Equal(Original, IO.File.ReadAllBytes(strFile & ".bak"))
+        Assert.False(IO.File.Exists(strFile & ".remux"))
+        Assert.Equal("OK", f.lvMKV.Items(0).ImageKey)
+        Assert.Equal(0, f.pbComplete.Value)
+        f.Close()
+    End Sub
+
+    <Fact>
+    Public Sub TrackIDsKeepJustThoseTracks()
+        Dim strFile As String = MakeMkv(IO.Path.Combine(NewFolder(), "a.mkv"), ThreeAudioTwoSubs)
+        Dim f As frmMain = SearchAndCheck(strFile, Rename:=False)
+        f.cbAudioTyp.SelectedIndex = 1
+        f.tbAudio.Text = "0; 2"
+        f.cbSubtitleTyp.SelectedIndex = 1
+        f.tbSubtiles.Text = "4"
+        f.btConvert.PerformClick()
+        Assert.Equal({"ager", "afre", "seng"}, Tracks(IO.Path.Combine(IO.Path.GetDirectoryName(strFile), "Remux", "a.mkv")))
+        Assert.Equal(5, Tracks(strFile).Length)
+        f.Close()
+    End Sub
+
+    <Fact>
+    Public Sub AFileMkvmergeDoesNotWriteGetsFailAndItsLog()
+        Dim strFile As String = MakeMkv(IO.Path.Combine(NewFolder(), "gone.mkv"), ThreeAudioTwoSubs)
+        Dim f As frmMain = SearchAndCheck(strFile)
+        IO.File.Delete(strFile)
+        f.tbAudio.Text = "ger"
+        f.btConvert.PerformClick()
+        Assert.Equal("FAIL", f.lvMKV.Items(0).ImageKey)
+        Dim strLog As String = IO.File.ReadAllText(IO.Path.Combine(IO.Path.GetDirectoryName(GetType(frmMain).Assembly.Location), "Error.txt"))
+        Assert.Contains("Process-Arguments: -o """ & strFile & ".remux"" ", strLog)
+        f.Close()
+    End Sub
+End Class
