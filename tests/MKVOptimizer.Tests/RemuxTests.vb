@@ -7,9 +7,7 @@ Public Class RemuxTests
     End Function
 
     Private Shared Function SearchAndCheck(ByVal strFile As String, Optional ByVal Rename As Boolean = True) As frmMain
-        Dim f As frmMain = OpenMain(Stubs, Rename)
-        f.tbFolder.Text = IO.Path.GetDirectoryName(strFile)
-        f.btSearch.PerformClick()
+        Dim f As frmMain = Search(IO.Path.GetDirectoryName(strFile), Rename)
         f.lvMKV.Items(0).Checked = True
         Return f
     End Function
