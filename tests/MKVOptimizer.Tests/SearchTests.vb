@@ -58,4 +58,28 @@ Public Class SearchTests
         Dim s As cSubtitles = Assert.Single(mi.Subtitles)
         Assert.Equal({2, "und", "S_TEXT/UTF8"}, {s.Track_ID, s.Language, s.Codec_ID})
     End Sub
+
+    <Fact>
+    Public Sub ListMenuChecksAllInvertsAndChecksNone()
+        Dim f As frmMain = Search(Folder)
+        Dim Checks = Function() (From item As ListViewItem In f.lvMKV.Items Select item.Checked).ToArray
+        f.AllesMarkierenToolStripMenuItem.PerformClick()
+        Assert.Equal({True, True}, Checks())
+        f.lvMKV.Items(0).Checked = False
+        f.AuswahlUmkehrenToolStripMenuItem.PerformClick()
+        Assert.Equal({True, False}, Checks())
+        f.NichtsAuswählenToolStripMenuItem.PerformClick()
+        Assert.Equal({False, False}, Checks())
+        f.Close()
+    End Sub
+
+    <Fact>
+    Public Sub DroppingAFolderOnTheFolderBoxSearchesIt()
+        Dim f As frmMain = OpenMain(Stubs)
+        Dim data As New DataObject(DataFormats.FileDrop, New String() {Folder})
+        GetType(Control).GetMethod("OnDragDrop", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(f.tbFolder, {New DragEventArgs(data, 0, 0, 0, DragDropEffects.All, DragDropEffects.All)})
+        Assert.Equal(Folder, f.tbFolder.Text)
+        Assert.Equal({"a.mkv", "c.MKV"}, Column(f, 0))
+        f.Close()
+    End Sub
 End Class
