@@ -78,7 +78,7 @@ Public Class frmMain
         If rbNewFolder.Checked Then
             Dim fbdMKV As New FolderBrowserDialog
             fbdMKV.Description = mSpeech.strFolderDialog
-            fbdMKV.ShowDialog()
+            If fbdMKV.ShowDialog() <> DialogResult.OK Then Exit Sub
             StrFolder = fbdMKV.SelectedPath
         End If
         If cbAudioTyp.SelectedIndex = 1 Then
@@ -167,6 +167,8 @@ Public Class frmMain
                     End Select
                 Next
                 strAudioStream = strAudioStream.TrimEnd(","c)
+                ' As with subtitles below, "-a" alone becomes "-A", which drops all audio tracks.
+                If strAudioStream.Trim = "-a" Then strAudioStream = "-A"
                 ' When every audio track is kept there is nothing to remove. Together with
                 ' OptimizeSub this decides whether the file is remuxed at all.
                 If miFile.Audio.Count = iSelectedAudio Then OptimizeAudio = False
@@ -285,7 +287,7 @@ Public Class frmMain
                     End While
                     strArgError &= "--------------------------------------" & vbCrLf & vbCrLf
 
-                    If chkDateTime.Checked Then
+                    If chkDateTime.Checked AndAlso IO.File.Exists(strFilename_Dest) Then
                         ' The times go onto the new file before it takes over the original name.
                         System.IO.File.SetCreationTime(strFilename_Dest, strFilecreationtime_orig)
                         System.IO.File.SetLastAccessTime(strFilename_Dest, strAccesstime_orig)
@@ -304,7 +306,7 @@ Public Class frmMain
                             foundItem.SubItems(1).Text = SetBytes((My.Computer.FileSystem.GetFileInfo(strFilename_orig).Length)) & " (" & SetBytes(dbFdSize) & ")"
                             ' The original name must be freed first, since File.Move throws when
                             ' the target already exists.
-                            If rbRenameFile.Checked Then IO.File.Move(strFilename_orig, strFilename_orig & ".bak")
+                            If rbRenameFile.Checked Then My.Computer.FileSystem.MoveFile(strFilename_orig, strFilename_orig & ".bak", True)
                             If rbDelete.Checked Then IO.File.Delete(strFilename_orig)
                             IO.File.Move(strFilename_Dest, strFilename_orig)
                             foundItem.ImageKey = "OK"

@@ -16,6 +16,7 @@ Public Class RemuxTests
     Public Sub RenameKeepsTheGermanAudioAndNoSubtitles()
         Dim strFile As String = MakeMkv(IO.Path.Combine(NewFolder(), "a.mkv"), ThreeAudioTwoSubs)
         Dim Original() As Byte = IO.File.ReadAllBytes(strFile)
+        IO.File.WriteAllText(strFile & ".bak", "backup of an earlier run")
         Dim f As frmMain = SearchAndCheck(strFile)
         f.tbAudio.Text = "ger"
         f.tbSubtiles.Text = ""
@@ -43,10 +44,42 @@ Public Class RemuxTests
     End Sub
 
     <Fact>
+    Public Sub NoMatchingAudioLanguageDropsAllAudio()
+        Dim strFile As String = MakeMkv(IO.Path.Combine(NewFolder(), "a.mkv"), ThreeAudioTwoSubs)
+        Dim f As frmMain = SearchAndCheck(strFile, Rename:=False)
+        f.tbAudio.Text = "jpn"
+        f.tbSubtiles.Text = "ger"
+        f.btConvert.PerformClick()
+        Assert.Equal({"sger"}, Tracks(IO.Path.Combine(IO.Path.GetDirectoryName(strFile), "Remux", "a.mkv")))
+        f.Close()
+    End Sub
+
+    <Fact>
+    Public Sub CancellingTheNewFolderDialogWritesNothing()
+        Dim strName As String = Guid.NewGuid.ToString("N") & ".mkv"
+        Dim strFile As String = MakeMkv(IO.Path.Combine(NewFolder(), strName), ThreeAudioTwoSubs)
+        Dim f As frmMain = SearchAndCheck(strFile, Rename:=False)
+        Check(f, "rbNewFolder")
+        f.tbAudio.Text = "ger"
+        Dim tmCancel As New Timer With {.Interval = 200}
+        AddHandler tmCancel.Tick, Sub()
+                                      tmCancel.Stop()
+                                      For Each frmDialog As Form In Application.OpenForms.Cast(Of Form).Where(Function(o) o IsNot f).ToArray
+                                          frmDialog.Close()
+                                      Next
+                                  End Sub
+        tmCancel.Start()
+        f.btConvert.PerformClick()
+        Assert.False(IO.File.Exists(IO.Path.Combine(Application.StartupPath, strName)))
+        f.Close()
+    End Sub
+
+    <Fact>
     Public Sub AFileMkvmergeDoesNotWriteGetsFailAndItsLog()
         Dim strFile As String = MakeMkv(IO.Path.Combine(NewFolder(), "gone.mkv"), ThreeAudioTwoSubs)
         Dim f As frmMain = SearchAndCheck(strFile)
         IO.File.Delete(strFile)
+        Check(f, "chkDateTime")
         f.tbAudio.Text = "ger"
         f.btConvert.PerformClick()
         Assert.Equal("FAIL", f.lvMKV.Items(0).ImageKey)
