@@ -285,6 +285,8 @@ Public Class frmMain
                             strArgError &= outputLine & vbCrLf
                         End If
                     End While
+                    strArgError &= process.StandardOutput.ReadToEnd & process.StandardError.ReadToEnd
+                    process.Dispose()
                     strArgError &= "--------------------------------------" & vbCrLf & vbCrLf
 
                     If chkDateTime.Checked AndAlso IO.File.Exists(strFilename_Dest) Then
@@ -630,7 +632,7 @@ Public Class frmMain
     End Sub
 
     Private Sub lbMKVVer_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles lbMKVVer.Click
-        If Me.lbMKVVer.Tag.ToString = "" Then
+        If CStr(Me.lbMKVVer.Tag) = "" Then
             Exit Sub
         Else
             Dim process As New Process
