@@ -305,7 +305,7 @@ Public Class frmMain
                             ' below the original path points at the new file. A larger output
                             ' gives a negative difference, which SetBytes shows with a minus sign.
                             Dim dbFdSize As Long = My.Computer.FileSystem.GetFileInfo(strFilename_orig).Length - My.Computer.FileSystem.GetFileInfo(strFilename_Dest).Length
-                            foundItem.SubItems(1).Text = SetBytes((My.Computer.FileSystem.GetFileInfo(strFilename_orig).Length)) & " (" & SetBytes(dbFdSize) & ")"
+                            foundItem.SubItems(1).Text = SetBytes(My.Computer.FileSystem.GetFileInfo(strFilename_orig).Length) & " (" & SetBytes(dbFdSize) & ")"
                             ' The original name must be freed first, since File.Move throws when
                             ' the target already exists.
                             If rbRenameFile.Checked Then My.Computer.FileSystem.MoveFile(strFilename_orig, strFilename_orig & ".bak", True)
@@ -347,7 +347,7 @@ Public Class frmMain
         End If
 
         gbSelectFolder.Enabled = False
-        Dim di As sDirInfo = CType(cFileSystem.GetFilesRecursive(Me.tbFolder.Text, {".mkv"}, lbStatus, cbSubFolders.Checked), sDirInfo)
+        Dim di As sDirInfo = cFileSystem.GetFilesRecursive(Me.tbFolder.Text, {".mkv"}, lbStatus, cbSubFolders.Checked)
         di.Dateinamen.Sort()
 
         'Einstellungen
