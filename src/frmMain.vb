@@ -160,7 +160,7 @@ Public Class frmMain
                             ' 11. The list "1,11," becomes ",1,11," which contains ",1," and
                             ' ",11," but not ",2,".
                             If ("," & arrAudiotracks).Contains("," & AudioStream.Track_ID.ToString & ",") Then
-                                'Track-ID übereinstimmend, um später nur die Tonspuren mit diSdesen behalten werden
+                                'Track-ID übereinstimmend, um später nur die Tonspuren mit diesen behalten werden
                                 strAudioStream &= AudioStream.Track_ID & ","
                                 iSelectedAudio += 1
                             End If
@@ -195,7 +195,7 @@ Public Class frmMain
                             End If
                         Case 1
                             If ("," & arrSubtitletracks).Contains("," & Substream.Track_ID.ToString & ",") Then
-                                'Track-ID übereinstimmend, um später nur die Tonspuren mit diSdesen behalten werden
+                                'Track-ID übereinstimmend, um später nur die Tonspuren mit diesen behalten werden
                                 strSubstream &= Substream.Track_ID & ","
                                 iSelectedSub += 1
                             End If
@@ -216,11 +216,11 @@ Public Class frmMain
                 ' mkvmerge and get no status icon.
                 If OptimizeAudio Or OptimizeSub Then
                     Dim strArgError As String = ""
-                    Dim strFilecreationtime As Date = Now
+                    Dim filestarttime As Date = Now
                     ' Timestamps are read before mkvmerge runs, while the original is unchanged.
-                    Dim strFilecreationtime_orig As Date = IO.File.GetCreationTime(strFilename_orig)
-                    Dim strAccesstime_orig As Date = IO.File.GetLastAccessTime(strFilename_orig)
-                    Dim strWritetime_orig As Date = IO.File.GetLastWriteTime(strFilename_orig)
+                    Dim creationtime_orig As Date = IO.File.GetCreationTime(strFilename_orig)
+                    Dim accesstime_orig As Date = IO.File.GetLastAccessTime(strFilename_orig)
+                    Dim writetime_orig As Date = IO.File.GetLastWriteTime(strFilename_orig)
 
                     foundItem.Selected = True
                     foundItem.EnsureVisible()
@@ -266,17 +266,17 @@ Public Class frmMain
                             Catch ex As Exception
                             End Try
 
-                            Dim TimeSpantotal As Double = DateDiff(DateInterval.Second, starttime, Now)
+                            Dim TimeSpanTotal As Double = DateDiff(DateInterval.Second, starttime, Now)
                             ' Remaining time is extrapolated from the rate so far. With 30 s
                             ' elapsed at 150 of 400: 30 / 150 * 400 - 30 = 50 s left. While the
                             ' bar value is still 0 the division does not give a finite number.
-                            Dim TimeSpanTotalRest As Double = ((TimeSpantotal / pbComplete.Value) * pbComplete.Maximum) - TimeSpantotal
-                            Dim TimeSpantFile As Double = DateDiff(DateInterval.Second, strFilecreationtime, Now)
-                            Dim TimeSpantFileRest As Double = ((TimeSpantFile / pbFile.Value) * pbFile.Maximum) - TimeSpantFile
+                            Dim TimeSpanTotalRest As Double = ((TimeSpanTotal / pbComplete.Value) * pbComplete.Maximum) - TimeSpanTotal
+                            Dim TimeSpanFile As Double = DateDiff(DateInterval.Second, filestarttime, Now)
+                            Dim TimeSpanFileRest As Double = ((TimeSpanFile / pbFile.Value) * pbFile.Maximum) - TimeSpanFile
                             lbProgressAll.Text = mSpeech.strProgress & ": " & Format((100 / pbComplete.Maximum) * pbComplete.Value, "##0.00") & "%"
                             lbProgressFile.Text = mSpeech.strProgress & ": " & Format(ProgressNumber, "##0") & "%"
                             lbProgressAll.Text &= " [" & Me.FormatSeconds(TimeSpanTotalRest, "HH:mm:ss") & "]"
-                            lbProgressFile.Text &= " [" & Me.FormatSeconds(TimeSpantFileRest, "HH:mm:ss") & "]"
+                            lbProgressFile.Text &= " [" & Me.FormatSeconds(TimeSpanFileRest, "HH:mm:ss") & "]"
                             Status("[" & Format(ProgressNumber, "##0") & "%] " & mSpeech.strRemoveAudiostream & " '" & System.IO.Path.GetFileNameWithoutExtension(strFilename_orig) & "' ...")
                             Application.DoEvents()
                         Else
@@ -291,9 +291,9 @@ Public Class frmMain
 
                     If chkDateTime.Checked AndAlso IO.File.Exists(strFilename_Dest) Then
                         ' The times go onto the new file before it takes over the original name.
-                        System.IO.File.SetCreationTime(strFilename_Dest, strFilecreationtime_orig)
-                        System.IO.File.SetLastAccessTime(strFilename_Dest, strAccesstime_orig)
-                        System.IO.File.SetLastWriteTime(strFilename_Dest, strWritetime_orig)
+                        System.IO.File.SetCreationTime(strFilename_Dest, creationtime_orig)
+                        System.IO.File.SetLastAccessTime(strFilename_Dest, accesstime_orig)
+                        System.IO.File.SetLastWriteTime(strFilename_Dest, writetime_orig)
                     End If
                     ' In the Remux-folder and new-folder modes the original stays in place and the
                     ' result is not checked here.
@@ -304,8 +304,8 @@ Public Class frmMain
                             ' Sizes are read while both files still exist, because after the swap
                             ' below the original path points at the new file. A larger output
                             ' gives a negative difference, which SetBytes shows with a minus sign.
-                            Dim dbFdSize As Long = My.Computer.FileSystem.GetFileInfo(strFilename_orig).Length - My.Computer.FileSystem.GetFileInfo(strFilename_Dest).Length
-                            foundItem.SubItems(1).Text = SetBytes(My.Computer.FileSystem.GetFileInfo(strFilename_orig).Length) & " (" & SetBytes(dbFdSize) & ")"
+                            Dim lngSizeDiff As Long = My.Computer.FileSystem.GetFileInfo(strFilename_orig).Length - My.Computer.FileSystem.GetFileInfo(strFilename_Dest).Length
+                            foundItem.SubItems(1).Text = SetBytes(My.Computer.FileSystem.GetFileInfo(strFilename_orig).Length) & " (" & SetBytes(lngSizeDiff) & ")"
                             ' The original name must be freed first, since File.Move throws when
                             ' the target already exists.
                             If rbRenameFile.Checked Then My.Computer.FileSystem.MoveFile(strFilename_orig, strFilename_orig & ".bak", True)
@@ -441,8 +441,8 @@ Public Class frmMain
         ' The build number counts days from the base date. The third version part is the day
         ' within the resulting year, counted from 0.
         Dim strDate As String = Format(DateAdd(DateInterval.Day, My.Application.Info.Version.Build, CDate("01.01.2000")), "dd.MM.yyyy")
-        Dim l As Long = DateDiff(DateInterval.Day, CDate("01.01." & Year(CDate(strDate))), CDate(strDate))
-        Dim strVersion As String = l.ToString
+        Dim lngDayOfYear As Long = DateDiff(DateInterval.Day, CDate("01.01." & Year(CDate(strDate))), CDate(strDate))
+        Dim strVersion As String = lngDayOfYear.ToString
         If withDate Then
             Return My.Application.Info.Version.Major & "." & My.Application.Info.Version.Minor & "." & strVersion & " (" & strDate & ")"
         Else
@@ -475,10 +475,10 @@ Public Class frmMain
     Private Sub SearchMKVToolNix()
         ' Searched in order: program folder, Program Files, Program Files (x86). The first folder
         ' holding both executables wins. If none does, MKV_Pfad keeps its previous value.
-        Dim intSearch() As String = {System.IO.Path.GetDirectoryName(Application.ExecutablePath), _
-                                     System.IO.Path.Combine(Environment.GetFolderPath(Environment.SpecialFolder.ProgramFiles), "MKVToolNix"), _
-                                     System.IO.Path.Combine(Environment.GetFolderPath(Environment.SpecialFolder.ProgramFilesX86), "MKVToolNix")}
-        For Each strPath As String In intSearch
+        Dim strFolders() As String = {System.IO.Path.GetDirectoryName(Application.ExecutablePath), _
+                                      System.IO.Path.Combine(Environment.GetFolderPath(Environment.SpecialFolder.ProgramFiles), "MKVToolNix"), _
+                                      System.IO.Path.Combine(Environment.GetFolderPath(Environment.SpecialFolder.ProgramFilesX86), "MKVToolNix")}
+        For Each strPath As String In strFolders
             If isMKVToolNix(strPath) Then
                 Media.MKV_Pfad = strPath
                 Exit For
