@@ -303,9 +303,9 @@ Public Class frmMain
                         If IO.File.Exists(strFilename_Dest) Then
                             ' Sizes are read while both files still exist, because after the swap
                             ' below the original path points at the new file. A larger output
-                            ' gives a negative difference, which SetBytes shows with a minus sign.
+                            ' gives a negative difference, which FormatBytes shows with a minus sign.
                             Dim lngSizeDiff As Long = My.Computer.FileSystem.GetFileInfo(strFilename_orig).Length - My.Computer.FileSystem.GetFileInfo(strFilename_Dest).Length
-                            foundItem.SubItems(1).Text = SetBytes(My.Computer.FileSystem.GetFileInfo(strFilename_orig).Length) & " (" & SetBytes(lngSizeDiff) & ")"
+                            foundItem.SubItems(1).Text = FormatBytes(My.Computer.FileSystem.GetFileInfo(strFilename_orig).Length) & " (" & FormatBytes(lngSizeDiff) & ")"
                             ' The original name must be freed first, since File.Move throws when
                             ' the target already exists.
                             If rbRenameFile.Checked Then My.Computer.FileSystem.MoveFile(strFilename_orig, strFilename_orig & ".bak", True)
@@ -488,7 +488,7 @@ Public Class frmMain
         GetMKVToolNixVersion(Media.MKV_Pfad)
     End Sub
 
-    Public Function SetBytes(ByVal Bytes As Long) As String
+    Public Function FormatBytes(ByVal Bytes As Long) As String
         Dim Neg As Boolean = False
         If Bytes < 0 Then Bytes *= -1 : Neg = True
         Dim Len As Double = Bytes
@@ -671,7 +671,7 @@ Public Class frmMain
                     If Me.cbIgnoreEmptySubs.Checked Then If intSubtitletracks = 0 Then showentry = False
                     If showentry Then
                         Dim lvItem As ListViewItem = Me.lvMKV.Items.Add(miItem.Filename)
-                        lvItem.SubItems.Add(SetBytes(miItem.Filesize))
+                        lvItem.SubItems.Add(FormatBytes(miItem.Filesize))
                         lvItem.SubItems.Add(Me.FormatSeconds(miItem.Duration))
                         Dim strAudio As String = ""
                         Dim strSub As String = ""

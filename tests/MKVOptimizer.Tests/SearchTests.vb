@@ -14,7 +14,7 @@ Public Class SearchTests
     Public Sub SearchListsTheFilesWithMoreTracksAndTheirTracks()
         Dim f As frmMain = Search(Folder)
         Assert.Equal({"a.mkv", "c.MKV"}, Column(f, 0))
-        Assert.Equal(f.SetBytes(New IO.FileInfo(IO.Path.Combine(Folder, "a.mkv")).Length), Column(f, 1)(0))
+        Assert.Equal(f.FormatBytes(New IO.FileInfo(IO.Path.Combine(Folder, "a.mkv")).Length), Column(f, 1)(0))
         Assert.Equal({"00:00:02", "00:00:02"}, Column(f, 2))
         Assert.Equal("0-ger (A_PCM/INT/LIT),  1-eng (A_PCM/INT/LIT),  2-fre (A_PCM/INT/LIT)", Column(f, 3)(0))
         Assert.Equal({"3-ger (S_TEXT/UTF8),  4-eng (S_TEXT/UTF8)", "2-ger (S_TEXT/UTF8)"}, Column(f, 4))
